@@ -127,13 +127,13 @@ Public Class Form1
         Dim dev As Interop.hhdusbmcLib.Device
         dev = curr.monitor.ConnectedDevice
 
-        Dim deviceName As String
-        deviceName = dev.Name
+        Dim deviceKey As String
+        deviceKey = dev.Key
 
         Dim item As ListViewItem
         For Each item In Me.ListView1.Items
-            ' Rows are matched by device name, and only the first match is reset.
-            If item.SubItems(0).Text = deviceName Then
+            ' Rows are matched by the Key column, as devices may share a name.
+            If item.SubItems(4).Text = deviceKey Then
                 item.Tag = False
                 item.Font = Control.DefaultFont
                 Exit For

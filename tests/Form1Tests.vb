@@ -77,6 +77,18 @@ Public Class Form1Tests
         Assert.Equal(0, tabs.TabCount)
         Assert.False(rows.Items(0).Font.Bold)
         Assert.False(CBool(rows.Items(0).Tag))
+
+        ' Of two devices that share a name, only the stopped one's row turns plain.
+        Click("Button1", 2)
+        Click("Button1", 3)
+        tabs.SelectedIndex = 1
+        Click("Button2")
+        Assert.Equal(1, tabs.TabCount)
+        Assert.True(rows.Items(2).Font.Bold)
+        Assert.False(rows.Items(3).Font.Bold)
+        Click("Button1", 3)
+        Assert.False(messageShown)
+        Assert.Equal(2, tabs.TabCount)
     End Sub
 
     <Fact>
