@@ -73,7 +73,7 @@ Public Class Form1
         dev = mc.Devices(Me.ListView1.SelectedIndices(0))
         Dim str As String
         str = dev.Name
-        If str.Length = 0 Then str = dev.Name
+        If str.Length = 0 Then str = dev.Key
 
         Dim page As TabPage
         page = New TabPage(str)
@@ -135,7 +135,9 @@ Public Class Form1
             ' Rows are matched by the Key column, as devices may share a name.
             If item.SubItems(4).Text = deviceKey Then
                 item.Tag = False
+                Dim boldFont As Font = item.Font
                 item.Font = Control.DefaultFont
+                boldFont.Dispose()
                 Exit For
             End If
         Next
