@@ -29,7 +29,7 @@ Partial Class Form1
         Me.TabControl1 = New System.Windows.Forms.TabControl()
         Me.DevName = New System.Windows.Forms.ColumnHeader()
         Me.Present = New System.Windows.Forms.ColumnHeader()
-        Me.Location = New System.Windows.Forms.ColumnHeader()
+        Me.DevLocation = New System.Windows.Forms.ColumnHeader()
         Me.Manufacturer = New System.Windows.Forms.ColumnHeader()
         Me.Key = New System.Windows.Forms.ColumnHeader()
         Me.SuspendLayout()
@@ -63,7 +63,7 @@ Partial Class Form1
         '
         'ListView1
         '
-        Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.DevName, Me.Present, Me.Location, Me.Manufacturer, Me.Key})
+        Me.ListView1.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.DevName, Me.Present, Me.DevLocation, Me.Manufacturer, Me.Key})
         Me.ListView1.Location = New System.Drawing.Point(12, 12)
         Me.ListView1.Name = "ListView1"
         Me.ListView1.Size = New System.Drawing.Size(411, 216)
@@ -87,9 +87,9 @@ Partial Class Form1
         '
         Me.Present.Text = "Present"
         '
-        'Location
+        'DevLocation
         '
-        Me.Location.Text = "Location"
+        Me.DevLocation.Text = "Location"
         '
         'Manufacturer
         '
@@ -121,7 +121,7 @@ Partial Class Form1
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents DevName As System.Windows.Forms.ColumnHeader
     Friend WithEvents Present As System.Windows.Forms.ColumnHeader
-    Friend WithEvents Location As System.Windows.Forms.ColumnHeader
+    Friend WithEvents DevLocation As System.Windows.Forms.ColumnHeader
     Friend WithEvents Manufacturer As System.Windows.Forms.ColumnHeader
     Friend WithEvents Key As System.Windows.Forms.ColumnHeader
 
