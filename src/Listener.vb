@@ -1,5 +1,3 @@
-Imports Interop.hhdusbmcLib
-
 ''' <summary>
 ''' Shows the traffic of one monitored device in its tab: a line for each packet that the monitor
 ''' hands on, with its direction, byte count and bytes in hex.

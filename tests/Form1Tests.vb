@@ -1,5 +1,3 @@
-Imports UsbmcVbSample
-
 ''' <summary>Drives Form1 on the stand-in's sample devices, as a user would with the mouse.</summary>
 Public Class Form1Tests
     Implements IDisposable
