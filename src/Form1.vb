@@ -133,7 +133,7 @@ Public Class Form1
         Dim item As ListViewItem
         For Each item In Me.ListView1.Items
             ' Rows are matched by the Key column, as devices may share a name.
-            If item.SubItems(4).Text = deviceKey Then
+            If item.SubItems(Me.Key.Index).Text = deviceKey Then
                 item.Tag = False
                 Dim boldFont As Font = item.Font
                 item.Font = Control.DefaultFont
